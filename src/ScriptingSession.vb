@@ -29,10 +29,10 @@ Public Class ScriptingSession
     Private Function ValidateVIN(Instance As Grooper.Core.DataInstance) As Boolean
 
         ' Letter values by alphabet position, where I, O and Q map to 0.
-        Dim MainTable As New List(Of Integer) From {1, 2, 3, 4, 5, 6, 7, 8, 0, 1, 2, 3, 4, 5, 0, 7, 0, 9, 2, 3, 4, 5, 6, 7, 8, 9 }
+        Dim LetterValues As New List(Of Integer) From {1, 2, 3, 4, 5, 6, 7, 8, 0, 1, 2, 3, 4, 5, 0, 7, 0, 9, 2, 3, 4, 5, 6, 7, 8, 9 }
         ' Position weights: the ninth weight is 0, so the check digit adds nothing to its own
         ' sum.
-        Dim SpaceTable As New List(Of Integer) From {8, 7, 6, 5, 4, 3, 2, 10, 0, 9, 8, 7, 6, 5, 4, 3, 2 }
+        Dim PositionWeights As New List(Of Integer) From {8, 7, 6, 5, 4, 3, 2, 10, 0, 9, 8, 7, 6, 5, 4, 3, 2 }
 
         Dim Values(16) As Integer
 
@@ -43,18 +43,18 @@ Public Class ScriptingSession
         Dim i = 0
         For Each c As Char In Instance.Value
             If c >= "A"c And c <= "Z"c Then
-                Values(i) = MainTable(Asc(c) - Asc("A")) * SpaceTable(i)
+                Values(i) = LetterValues(Asc(c) - Asc("A")) * PositionWeights(i)
             Else
-                Values(i) = (Asc(c) - Asc("0")) * SpaceTable(i)
+                Values(i) = (Asc(c) - Asc("0")) * PositionWeights(i)
             End If
             i += 1
         Next
 
         Dim Total = Values.Sum
-        Dim ValidCharacter = Values.Sum Mod 11
+        Dim Remainder = Values.Sum Mod 11
         ' A remainder of 10 becomes "X". Otherwise 48 plus the remainder is the ASCII code of
         ' that digit, so 7 gives "7".
-        Dim VINCheck As Char = IIf(ValidCharacter = 10, "X"c, Chr(48 + ValidCharacter))
+        Dim VINCheck As Char = IIf(Remainder = 10, "X"c, Chr(48 + Remainder))
 
         'Instance Value with Validation
 
