@@ -50,11 +50,10 @@ Public Class ScriptingSession
             i += 1
         Next
 
-        Dim Total = Values.Sum
         Dim Remainder = Values.Sum Mod 11
         ' A remainder of 10 becomes "X". Otherwise 48 plus the remainder is the ASCII code of
         ' that digit, so 7 gives "7".
-        Dim VINCheck As Char = IIf(Remainder = 10, "X"c, Chr(48 + Remainder))
+        Dim VINCheck As Char = If(Remainder = 10, "X"c, Chr(48 + Remainder))
 
         'Instance Value with Validation
 
